@@ -1,0 +1,87 @@
+Imports System.Drawing.Drawing2D
+Public Class NoVisFm
+
+    Private JForm As jimaku
+    Private mousePoint As Point
+
+    Public Sub New()
+        MyBase.New()
+
+        'This call is required by the Windows Form Designer.
+        InitializeComponent()
+
+    End Sub
+
+    Public Sub New(ByVal fr As jimaku)
+        MyBase.New()
+
+        'This call is required by the Windows Form Designer.
+        JForm = fr
+        InitializeComponent()
+
+        'Add any initialization after the InitializeComponent() call
+
+    End Sub
+    ''' <summary>
+    ''' Any exception, such as a non-integer width in TextBox_fuchi, is swallowed and leaves the
+    ''' window unpainted.
+    ''' </summary>
+    Private Sub Form1_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
+        Try
+            Dim mode As Drawing2D.SmoothingMode = e.Graphics.SmoothingMode
+            e.Graphics.SmoothingMode = Drawing2D.SmoothingMode.HighQuality
+            Dim cmode As Drawing2D.CompositingQuality = e.Graphics.CompositingQuality
+            e.Graphics.CompositingQuality = Drawing2D.CompositingQuality.HighQuality
+
+            Dim str As String = JForm.sample_text
+            Dim gpath As New GraphicsPath
+            gpath.AddString(JForm.textbox_jimaku.Text, New FontFamily(JForm.FontSet.Name), CType(JForm.FontSet.Style, Integer), JForm.FontSet.Size, New Point(0, 0), StringFormat.GenericDefault)
+
+            Dim pen As New Pen(JForm.ColorBox_fuchi.BackColor, CType(JForm.TextBox_fuchi.Text, Integer))
+            Dim brush As Brush = New SolidBrush(JForm.ColorBox_mojiiro.BackColor)
+
+            ' A zero-width GDI+ pen still draws a one-pixel line, so width "0" skips the stroke
+            ' and only the fill is drawn.
+            If JForm.TextBox_fuchi.Text <> "0" Then
+                e.Graphics.DrawPath(pen, gpath)
+            End If
+            ' Filling after stroking covers the inner half of the pen, so only the outer half
+            ' shows as the outline.
+            e.Graphics.FillPath(brush, gpath)
+
+            pen.Dispose()
+            brush.Dispose()
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Stores the grab point in client coordinates for the drag in MouseMove.
+    ''' </summary>
+    Private Sub Form1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseDown
+        If (e.Button And System.Windows.Forms.MouseButtons.Left) = System.Windows.Forms.MouseButtons.Left Then
+            '最初のクリック位置を記憶する
+            mousePoint = New Point(e.X, e.Y)
+        End If
+    End Sub
+
+
+    Private Sub Form1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
+        ' Moves by the cursor's offset from the grab point; grab at (10,5), cursor at (14,5)
+        ' shifts the form 4 px right.
+        If (e.Button And MouseButtons.Left) = MouseButtons.Left Then
+            Me.Left += (e.X - mousePoint.X)
+            Me.Top += (e.Y - mousePoint.Y)
+
+            JForm.TextBox_left.Text = Me.Left
+            JForm.TextBox_Top.Text = Me.Top
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Handles DoubleClick, not Load: a double-click hides the window.
+    ''' </summary>
+    Private Sub NoVisFm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.DoubleClick
+        Me.Visible = False
+    End Sub
+End Class

@@ -1,0 +1,74 @@
+Public Class NoVisFmImg
+
+    Private JForm As jimaku
+    Private mousePoint As Point
+
+    Public Sub New()
+        MyBase.New()
+
+        'This call is required by the Windows Form Designer.
+        InitializeComponent()
+
+    End Sub
+
+    Public Sub New(ByVal fr As jimaku)
+        MyBase.New()
+
+        'This call is required by the Windows Form Designer.
+        JForm = fr
+        InitializeComponent()
+
+        'Add any initialization after the InitializeComponent() call
+
+    End Sub
+    Private Sub Form1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseDown
+        ' Stores the grab point in client coordinates for the drag in MouseMove.
+        If (e.Button And System.Windows.Forms.MouseButtons.Left) = System.Windows.Forms.MouseButtons.Left Then
+            '最初のクリック位置を記憶する
+            mousePoint = New Point(e.X, e.Y)
+        End If
+    End Sub
+
+    Private Sub Form1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
+        If (e.Button And MouseButtons.Left) = MouseButtons.Left Then
+            ' Shifting by the offset from the grab point keeps it under the cursor.
+            Me.Left += (e.X - mousePoint.X)
+            Me.Top += (e.Y - mousePoint.Y)
+
+            JForm.TextBox_imgLeft.Text = Me.Left
+            JForm.TextBox_imgTop.Text = Me.Top
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Any exception, such as a missing or unreadable file, is swallowed and leaves the window
+    ''' blank.
+    ''' </summary>
+    Private Sub Form1_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
+        Try
+            ' The file named in TextBox_imgOpen is read again on every paint.
+            Dim img As New System.Drawing.Bitmap(JForm.TextBox_imgOpen.Text)
+
+            Dim mode As Drawing2D.SmoothingMode = e.Graphics.SmoothingMode
+            e.Graphics.SmoothingMode = Drawing2D.SmoothingMode.HighQuality
+            Dim cmode As Drawing2D.CompositingQuality = e.Graphics.CompositingQuality
+            e.Graphics.CompositingQuality = Drawing2D.CompositingQuality.HighQuality
+            Dim g As System.Drawing.Graphics = Me.CreateGraphics()
+            g.InterpolationMode = System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
+
+
+            ' Stretches the picture to imgRsizeW by imgRsizeH from the top-left, whatever its own
+            ' size.
+            g.DrawImage(img, 0, 0, JForm.imgRsizeW, JForm.imgRsizeH)
+            g.Dispose()
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Handles DoubleClick, not Load: a double-click hides the window.
+    ''' </summary>
+    Private Sub NoVisFmImg_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.DoubleClick
+        Me.Visible = False
+    End Sub
+End Class

@@ -658,8 +658,8 @@ Public Class FormMain
     '読み込んだレス数の呼出
     Sub ReadRes()
         Try
-            If System.IO.File.Exists(DirLog + "\Res" + AllText) = True Then
-                Dim srr As New System.IO.StreamReader(DirLog + "\Res" + AllText, System.Text.Encoding.GetEncoding(932))
+            If System.IO.File.Exists(DirLog + Path.DirectorySeparatorChar + "Res" + AllText) = True Then
+                Dim srr As New System.IO.StreamReader(DirLog + Path.DirectorySeparatorChar + "Res" + AllText, System.Text.Encoding.GetEncoding(932))
 
                 Dim line As String
                 line = srr.ReadLine()
@@ -678,7 +678,7 @@ Public Class FormMain
     Sub SaveRes(ByVal count As Integer)
 
         Try
-            Dim swr As New System.IO.StreamWriter(DirLog + "\Res" + AllText, False, Encoding.GetEncoding(932))
+            Dim swr As New System.IO.StreamWriter(DirLog + Path.DirectorySeparatorChar + "Res" + AllText, False, Encoding.GetEncoding(932))
             ' ResCount starts at 1 and is raised after every counted reply, so it ends one past
             ' the last one. count - 1 is therefore the number of replies seen. With five replies
             ' ResCount is 6 and 5 is stored; ReadRes loads that into NewRes, and the next fetch
@@ -716,12 +716,12 @@ Public Class FormMain
             End Try
 
             Dim CheckServerEncodeChange As Integer
-            ' Code page 20932 (EUC-JP) is used for codes 2 and 3, and 932 (Shift_JIS) for all
+            ' Code page 51932 (EUC-JP) is used for codes 2 and 3, and 932 (Shift_JIS) for all
             ' others.
             If CheckServer = 1 Then
                 CheckServerEncodeChange = 932
             ElseIf CheckServer = 2 Or CheckServer = 3 Then
-                CheckServerEncodeChange = 20932
+                CheckServerEncodeChange = 51932
             Else
                 CheckServerEncodeChange = 932
             End If
@@ -764,7 +764,7 @@ Public Class FormMain
             ' With no new replies, only the TextBox_ResRes text is appended to Read.txt. Otherwise
             ' the gathered text is appended to the log and the new count is saved.
             If ResRes = False Then
-                Dim sw As New System.IO.StreamWriter(DirLog + "\" + ReadText, True, Encoding.GetEncoding(932))
+                Dim sw As New System.IO.StreamWriter(DirLog + Path.DirectorySeparatorChar + ReadText, True, Encoding.GetEncoding(932))
                 sw.WriteLine(TextBox_ResRes.Text)
                 sw.Close()
             Else
@@ -1258,7 +1258,7 @@ jimaku_tuika:
     ''' </summary>
     Sub kakikomi()
 
-        Dim sw As New System.IO.StreamWriter(DirLog + "\" + AllText, True, Encoding.GetEncoding(932))
+        Dim sw As New System.IO.StreamWriter(DirLog + Path.DirectorySeparatorChar + AllText, True, Encoding.GetEncoding(932))
         Try
             sw.WriteLine(HonbunStr)
 
@@ -1338,8 +1338,8 @@ jimaku_tuika:
     Sub CommandPrompt()
 
         Try
-            If System.IO.File.Exists(DirLog + "\" + ReadText) = True Then
-                Dim srr As New System.IO.StreamReader(DirLog + "\" + ReadText, System.Text.Encoding.GetEncoding(932))
+            If System.IO.File.Exists(DirLog + Path.DirectorySeparatorChar + ReadText) = True Then
+                Dim srr As New System.IO.StreamReader(DirLog + Path.DirectorySeparatorChar + ReadText, System.Text.Encoding.GetEncoding(932))
 
 
                 Dim line As String
@@ -1490,8 +1490,8 @@ jimaku_tuika:
     ''' </summary>
     Sub ReadFormLog()
         Try
-            If System.IO.File.Exists(DirLog + "\" + AllText) Then
-                Dim sr As New System.IO.StreamReader(DirLog + "\" + AllText, System.Text.Encoding.GetEncoding(932))
+            If System.IO.File.Exists(DirLog + Path.DirectorySeparatorChar + AllText) Then
+                Dim sr As New System.IO.StreamReader(DirLog + Path.DirectorySeparatorChar + AllText, System.Text.Encoding.GetEncoding(932))
                 Dim AllLine As String
 
                 AllLine = sr.ReadToEnd()
@@ -1749,7 +1749,7 @@ jimaku_tuika:
         If Flag = 0 Then
             If f.CheckBox_img.Checked = True Then
                 moveimg = moveimg.Replace(ControlChars.CrLf, "")
-                oForm_jimaku.TextBox_imgOpen.Text = Application.StartupPath + "\" + DirSrc + "\" + moveimg
+                oForm_jimaku.TextBox_imgOpen.Text = Path.Combine(Application.StartupPath, DirSrc, moveimg)
                 oForm_jimaku.ShowImg()
             End If
         End If
@@ -1758,7 +1758,7 @@ jimaku_tuika:
         If Flag = 1 Or Flag = 2 Then
             If oForm_jimaku.CheckBox_AddImg.Checked = True Then
                 moveimg = moveimg.Replace(ControlChars.CrLf, "")
-                oForm_jimaku.TextBox_imgOpen.Text = Application.StartupPath + "\" + DirSrc + "\" + moveimg
+                oForm_jimaku.TextBox_imgOpen.Text = Path.Combine(Application.StartupPath, DirSrc, moveimg)
                 oForm_jimaku.ShowImg()
             End If
         End If

@@ -61,12 +61,12 @@ Dim MForm As FormMain
 
         Try
 
-            If System.IO.File.Exists(DirLog & "\" & AllText) = True Then
+            If System.IO.File.Exists(DirLog & Path.DirectorySeparatorChar & AllText) = True Then
 
 
                 ' Code page 932 is Shift_JIS, the encoding the log is read with here and
                 ' Read.txt is written with below.
-                Dim sreader As New System.IO.StreamReader(DirLog & "\" & AllText, System.Text.Encoding.GetEncoding(932))
+                Dim sreader As New System.IO.StreamReader(DirLog & Path.DirectorySeparatorChar & AllText, System.Text.Encoding.GetEncoding(932))
                 Dim ReadLog As String
                 ReadLog = sreader.ReadToEnd()
 
@@ -361,7 +361,7 @@ Dim MForm As FormMain
         If Flag <> 2 Then
 
             ' Read.txt is overwritten each time, so it only ever holds the latest text.
-            Dim Sw As New StreamWriter(DirLog & "\Read.txt", False, System.Text.Encoding.GetEncoding(932))
+            Dim Sw As New StreamWriter(DirLog & Path.DirectorySeparatorChar & "Read.txt", False, System.Text.Encoding.GetEncoding(932))
             Sw.WriteLine(BefAftReadSTR)
             Sw.Close()
 
@@ -405,7 +405,7 @@ Dim MForm As FormMain
 
         End If
 
-        Dim Sw As New StreamWriter(DirLog & "\Read.txt", False, System.Text.Encoding.GetEncoding(932))
+        Dim Sw As New StreamWriter(DirLog & Path.DirectorySeparatorChar & "Read.txt", False, System.Text.Encoding.GetEncoding(932))
         Sw.WriteLine(str)
         Sw.Close()
 

@@ -21,6 +21,9 @@ Friend Module Ui
         Dim t As New Thread(Sub()
                                 Try
                                     body()
+                                    For Each form In Application.OpenForms.Cast(Of Form)().ToList()
+                                        form.Dispose()
+                                    Next
                                 Catch ex As Exception
                                     err = ex
                                 End Try
@@ -134,7 +137,7 @@ Friend Class Board
     Sub AddReply(page As String, line As String, enc As Encoding)
         Dim file = Path.Combine(root, page)
         Dim lines = New List(Of String)(IO.File.ReadAllLines(file, enc))
-        Dim at = lines.FindIndex(Function(l) l.Contains("delform"))
+        Dim at = lines.FindLastIndex(Function(l) l.Contains("delform"))
         lines.Insert(If(at < 0, lines.Count, at), line)
         IO.File.WriteAllLines(file, lines, enc)
     End Sub

@@ -1,6 +1,7 @@
 Imports System.IO
 Imports System.Text
 Imports System.Windows.Forms
+Imports RalvoDex
 Imports Xunit
 
 Public Class FetchTests
@@ -97,14 +98,15 @@ Public Class FetchTests
                        Assert.False(m.Timer1.Enabled)
                        Ui.ReadOn(m)
                        Assert.True(m.Timer1.Enabled)
-                       Directory.Delete("Log", True)
-                       m.Timer1.Interval = 10
-                       Ui.Pump(300)
-                       Assert.False(Directory.Exists("Log"))
-                       count.SetValue(m, 90)
-                       Ui.PumpUntil(Function() File.Exists(Path.Combine("Log", "101.txt")))
-                       Assert.True(File.Exists(Path.Combine("Log", "101.txt")))
                        m.Timer1.Stop()
+                       Directory.Delete("Log", True)
+                       Dim tick = GetType(FormMain).GetMethod("Timer1_Tick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                       count.SetValue(m, 89)
+                       tick.Invoke(m, {m.Timer1, EventArgs.Empty})
+                       Assert.EndsWith("[89]", m.Text)
+                       Assert.False(Directory.Exists("Log"))
+                       tick.Invoke(m, {m.Timer1, EventArgs.Empty})
+                       Assert.True(File.Exists(Path.Combine("Log", "101.txt")))
                    End Sub)
         End Using
     End Sub

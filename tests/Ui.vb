@@ -8,7 +8,7 @@ Imports RalvoDex
 
 ''' <summary>
 ''' Runs a test the way the program runs: on its own UI thread (so My.Forms gives a new FormMain),
-''' in a new empty working folder, with the board's stand-in pages served on 127.0.0.1.
+''' in a new empty working folder.
 ''' </summary>
 Friend Module Ui
     Friend ReadOnly Sjis As Encoding = Encoding.GetEncoding(932)
@@ -21,11 +21,12 @@ Friend Module Ui
         Dim t As New Thread(Sub()
                                 Try
                                     body()
+                                Catch ex As Exception
+                                    err = ex
+                                Finally
                                     For Each form In Application.OpenForms.Cast(Of Form)().ToList()
                                         form.Dispose()
                                     Next
-                                Catch ex As Exception
-                                    err = ex
                                 End Try
                             End Sub)
         t.SetApartmentState(ApartmentState.STA)

@@ -1467,7 +1467,8 @@ jimaku_tuika:
     End Sub
 
     ''' <summary>
-    ''' Settings and the list are pushed to the log window only when it is being shown.
+    ''' Settings are pushed to the log window only when it is being shown; the list and the log
+    ''' file name are also pushed by ReadFormLog after each run.
     ''' </summary>
     Sub ShowLog()
         If f.Visible = False Then
@@ -1504,6 +1505,7 @@ jimaku_tuika:
                 Dim strArray2() As String
                 strArray = Split(AllLine, "<end>")
 
+                f.AllText = AllText
                 f.ListView_log.Clear()
                 f.ListView_log.View = View.Details
 

@@ -1806,8 +1806,8 @@ jimaku_tuika:
 
                 If oForm_jimaku.CheckBox_NotYomiko.Checked = True Then
                     ' With CheckBox_NotYomiko checked, each tick waits TextBox_BackTime seconds
-                    ' ("5" gives 5000 ms); otherwise ticks come every second.
-                    Timer_douki.Interval = CInt(oForm_jimaku.TextBox_BackTime.Text) * 1000
+                    ' ("5" gives 5000 ms, "0" one second); otherwise ticks come every second.
+                    Timer_douki.Interval = Math.Max(CInt(oForm_jimaku.TextBox_BackTime.Text), 1) * 1000
                 Else
                     Timer_douki.Interval = 1000
                 End If

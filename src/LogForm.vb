@@ -148,6 +148,7 @@ Dim MForm As FormMain
 
                             ListView_log.Items.Add(CStr(Count + 1), ResKazu)
                             ListView_log.Items(ResKazu).SubItems.Add(SplitSTR(Count))
+                            ListView_log.Items(ResKazu).SubItems.Add("")
 
                         End If
 
@@ -181,6 +182,7 @@ Dim MForm As FormMain
 
                             ListView_log.Items.Add(CStr(Count + 1), ResKazu)
                             ListView_log.Items(ResKazu).SubItems.Add(SplitSTR(Count))
+                            ListView_log.Items(ResKazu).SubItems.Add("")
 
                         End If
 

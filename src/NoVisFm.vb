@@ -35,7 +35,8 @@ Public Class NoVisFm
 
             Dim str As String = JForm.sample_text
             Dim gpath As New GraphicsPath
-            gpath.AddString(JForm.textbox_jimaku.Text, New FontFamily(JForm.FontSet.Name), CType(JForm.FontSet.Style, Integer), JForm.FontSet.Size, New Point(0, 0), StringFormat.GenericDefault)
+            Dim family As New FontFamily(JForm.FontSet.Name)
+            gpath.AddString(JForm.textbox_jimaku.Text, family, CType(JForm.FontSet.Style, Integer), JForm.FontSet.Size, New Point(0, 0), StringFormat.GenericDefault)
 
             Dim pen As New Pen(JForm.ColorBox_fuchi.BackColor, CType(JForm.TextBox_fuchi.Text, Integer))
             Dim brush As Brush = New SolidBrush(JForm.ColorBox_mojiiro.BackColor)
@@ -51,6 +52,8 @@ Public Class NoVisFm
 
             pen.Dispose()
             brush.Dispose()
+            gpath.Dispose()
+            family.Dispose()
         Catch ex As Exception
         End Try
     End Sub

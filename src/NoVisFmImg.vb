@@ -53,14 +53,14 @@ Public Class NoVisFmImg
             e.Graphics.SmoothingMode = Drawing2D.SmoothingMode.HighQuality
             Dim cmode As Drawing2D.CompositingQuality = e.Graphics.CompositingQuality
             e.Graphics.CompositingQuality = Drawing2D.CompositingQuality.HighQuality
-            Dim g As System.Drawing.Graphics = Me.CreateGraphics()
+            Dim g As System.Drawing.Graphics = e.Graphics
             g.InterpolationMode = System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
 
 
             ' Stretches the picture to imgRsizeW by imgRsizeH from the top-left, whatever its own
             ' size.
             g.DrawImage(img, 0, 0, JForm.imgRsizeW, JForm.imgRsizeH)
-            g.Dispose()
+            img.Dispose()
         Catch ex As Exception
         End Try
     End Sub

@@ -49,6 +49,7 @@ Partial Public Class jimaku
             ' sets.
             ChangeBackColor()
             f_NoVisFm.FormBorderStyle = FormBorderStyle.None
+            If f_NoVisFm.BackgroundImage IsNot Nothing Then f_NoVisFm.BackgroundImage.Dispose()
             f_NoVisFm.BackgroundImage = Nothing
             ' Clearing the old bitmap and repainting leaves only the key colour before the new
             ' subtitle is drawn.
@@ -71,6 +72,7 @@ Partial Public Class jimaku
             JimakuBitmap.MakeTransparent(f_NoVisFm.BackColor)
 
             With f_NoVisFm
+                g.Dispose()
                 g = Graphics.FromImage(.BackgroundImage)
                 .Font = New Font(FontSet.Name, FontSet.Size)
                 gs.AddString(textbox_jimaku.Text, New FontFamily(FontSet.Name), _
@@ -172,6 +174,7 @@ Partial Public Class jimaku
 
         PictureBox1.Image = mbit
         With PictureBox1
+            g.Dispose()
             g = Graphics.FromImage(.Image)
             .Font = New Font(FontSet.Name, FontSet.Size)
             gs.AddString("A", New FontFamily(FontSet.Name), _

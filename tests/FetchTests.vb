@@ -105,8 +105,13 @@ Public Class FetchTests
                        tick.Invoke(m, {m.Timer1, EventArgs.Empty})
                        Assert.EndsWith("[89]", m.Text)
                        Assert.False(Directory.Exists("Log"))
+                       m.oForm_jimaku.CheckBox_NotYomiko.Checked = True
+                       m.oForm_jimaku.TextBox_BackTime.Text = "0"
                        tick.Invoke(m, {m.Timer1, EventArgs.Empty})
                        Assert.True(File.Exists(Path.Combine("Log", "101.txt")))
+                       Assert.True(m.Timer_douki.Enabled)
+                       Ui.ReadOn(m)
+                       Assert.True(m.Timer1.Enabled)
                    End Sub)
         End Using
     End Sub

@@ -90,6 +90,7 @@ Public Class LogWindowTests
                        Assert.True(mirrors.Visible)
                        Assert.Equal("http://example.org:8080/" & vbCrLf & "http://example.net:8888/" & vbCrLf, mirrors.TextBox_mirrors.Text)
                        Assert.Equal({"4", "5"}, m.f.ListView_log.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).ToArray())
+                       Assert.Contains("鏡はこちら http://example.org:8080/live", Read(m, 0))
                    End Sub)
         End Using
     End Sub

@@ -569,7 +569,7 @@ Public Class FormMain
     End Sub
 
     ''' <summary>
-    ''' Runs from Form1_Closing and overwrites the file in the exact order Readini expects. The
+    ''' Runs from FormMain_Closing and overwrites the file in the exact order Readini expects. The
     ''' fixed strings written below are placeholders that keep later values on their lines.
     ''' </summary>
     Sub SaveIni()
@@ -1458,7 +1458,7 @@ jimaku_tuika:
     Private Sub Btn_damaru_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
     End Sub
 
-    Private Sub Form1_Closing(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub FormMain_Closing(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         SaveIni()
     End Sub
 
@@ -1558,20 +1558,20 @@ jimaku_tuika:
         End If
     End Sub
 
-    Private Sub TextBox_Timer_TextChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox_TimerSet.KeyPress
+    Private Sub TextBox_TimerSet_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox_TimerSet.KeyPress
         ' Only digits and backspace (Chr(8)) are accepted from the keyboard.
         If (e.KeyChar < "0"c Or e.KeyChar > "9"c) And e.KeyChar <> Chr(8) Then
             e.Handled = True
         End If
     End Sub
 
-    Private Sub TextBox_Timer_TextaChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Textbox_ResWaitA.KeyPress
+    Private Sub Textbox_ResWaitA_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Textbox_ResWaitA.KeyPress
         If (e.KeyChar < "0"c Or e.KeyChar > "9"c) And e.KeyChar <> Chr(8) Then
             e.Handled = True
         End If
     End Sub
 
-    Private Sub TextBox_Timer_TextbChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox_ResWaitB.KeyPress
+    Private Sub TextBox_ResWaitB_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox_ResWaitB.KeyPress
         If (e.KeyChar < "0"c Or e.KeyChar > "9"c) And e.KeyChar <> Chr(8) Then
             e.Handled = True
         End If

@@ -21,7 +21,7 @@ Dim MForm As FormMain
     ''' Closing is cancelled and the form is only hidden, so this instance and its public fields
     ''' stay alive to be shown again.
     ''' </summary>
-    Private Sub Form1_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub LogForm_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         e.Cancel = True
         Me.Visible = False
     End Sub
@@ -214,7 +214,7 @@ Dim MForm As FormMain
 
     End Sub
 
-    Private Sub ListView1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListView_log.DoubleClick
+    Private Sub ListView_log_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListView_log.DoubleClick
 
         RepeatEx(0, 0)
 

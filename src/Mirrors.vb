@@ -13,7 +13,7 @@ Public Class Mirrors
     ''' <summary>
     ''' Cancelling the close keeps the form undisposed, so it can be shown again.
     ''' </summary>
-    Private Sub Form1_Closing(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub Mirrors_Closing(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         e.Cancel = True
         Me.Visible = False
     End Sub

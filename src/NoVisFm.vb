@@ -26,7 +26,7 @@ Public Class NoVisFm
     ''' Any exception, such as a non-integer width in TextBox_fuchi, is swallowed and leaves the
     ''' window unpainted.
     ''' </summary>
-    Private Sub Form1_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
+    Private Sub NoVisFm_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
         Try
             Dim mode As Drawing2D.SmoothingMode = e.Graphics.SmoothingMode
             e.Graphics.SmoothingMode = Drawing2D.SmoothingMode.HighQuality
@@ -61,7 +61,7 @@ Public Class NoVisFm
     ''' <summary>
     ''' Stores the grab point in client coordinates for the drag in MouseMove.
     ''' </summary>
-    Private Sub Form1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseDown
+    Private Sub NoVisFm_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseDown
         If (e.Button And System.Windows.Forms.MouseButtons.Left) = System.Windows.Forms.MouseButtons.Left Then
             '最初のクリック位置を記憶する
             mousePoint = New Point(e.X, e.Y)
@@ -69,7 +69,7 @@ Public Class NoVisFm
     End Sub
 
 
-    Private Sub Form1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
+    Private Sub NoVisFm_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
         ' Moves by the cursor's offset from the grab point; grab at (10,5), cursor at (14,5)
         ' shifts the form 4 px right.
         If (e.Button And MouseButtons.Left) = MouseButtons.Left Then
@@ -81,10 +81,7 @@ Public Class NoVisFm
         End If
     End Sub
 
-    ''' <summary>
-    ''' Handles DoubleClick, not Load: a double-click hides the window.
-    ''' </summary>
-    Private Sub NoVisFm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.DoubleClick
+    Private Sub NoVisFm_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.DoubleClick
         Me.Visible = False
     End Sub
 End Class

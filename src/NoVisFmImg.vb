@@ -21,7 +21,7 @@ Public Class NoVisFmImg
         'Add any initialization after the InitializeComponent() call
 
     End Sub
-    Private Sub Form1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseDown
+    Private Sub NoVisFmImg_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseDown
         ' Stores the grab point in client coordinates for the drag in MouseMove.
         If (e.Button And System.Windows.Forms.MouseButtons.Left) = System.Windows.Forms.MouseButtons.Left Then
             '最初のクリック位置を記憶する
@@ -29,7 +29,7 @@ Public Class NoVisFmImg
         End If
     End Sub
 
-    Private Sub Form1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
+    Private Sub NoVisFmImg_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
         If (e.Button And MouseButtons.Left) = MouseButtons.Left Then
             ' Shifting by the offset from the grab point keeps it under the cursor.
             Me.Left += (e.X - mousePoint.X)
@@ -44,7 +44,7 @@ Public Class NoVisFmImg
     ''' Any exception, such as a missing or unreadable file, is swallowed and leaves the window
     ''' blank.
     ''' </summary>
-    Private Sub Form1_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
+    Private Sub NoVisFmImg_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
         Try
             ' The file named in TextBox_imgOpen is read again on every paint.
             Dim img As New System.Drawing.Bitmap(JForm.TextBox_imgOpen.Text)
@@ -65,10 +65,7 @@ Public Class NoVisFmImg
         End Try
     End Sub
 
-    ''' <summary>
-    ''' Handles DoubleClick, not Load: a double-click hides the window.
-    ''' </summary>
-    Private Sub NoVisFmImg_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.DoubleClick
+    Private Sub NoVisFmImg_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.DoubleClick
         Me.Visible = False
     End Sub
 End Class

@@ -13,7 +13,7 @@ Partial Public Class jimaku
     Dim f_NoVisFmimg As New NoVisFmImg(Me)
     Public sample_text As String
 
-    Private Sub Form1_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub jimaku_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         ' Closing only hides the window, so this instance and its two overlay forms survive for
         ' reuse.
         e.Cancel = True
@@ -23,7 +23,7 @@ Partial Public Class jimaku
     Public FirstWake As Integer = 0
     Public imgRsizeW As Integer
     Public imgRsizeH As Integer
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_hyouji.Click
+    Private Sub Button_hyouji_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_hyouji.Click
         ShowJimaku()
     End Sub
     Private Sub Button_hihyouji_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_hihyouji.Click
@@ -129,15 +129,14 @@ Partial Public Class jimaku
     End Sub
 
     ''' <summary>
-    ''' This runs on Click, not on TextChanged. The read-only swatch stores the colour in its
-    ''' BackColor.
+    ''' The read-only swatch stores the colour in its BackColor.
     ''' </summary>
-    Private Sub ColorBox_mojiiro_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ColorBox_mojiiro.Click
+    Private Sub ColorBox_mojiiro_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ColorBox_mojiiro.Click
         ColorDir(1)
         sample()
     End Sub
 
-    Private Sub ColorBox_fuchi_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ColorBox_fuchi.Click
+    Private Sub ColorBox_fuchi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ColorBox_fuchi.Click
         ColorDir(2)
         sample()
     End Sub
@@ -189,7 +188,7 @@ Partial Public Class jimaku
         g.Dispose()
     End Sub
 
-    Private Sub Form1_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PictureBox1.Paint
+    Private Sub PictureBox1_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PictureBox1.Paint
         Try
             Dim BeforeSmoothingMode As Drawing2D.SmoothingMode = e.Graphics.SmoothingMode
             e.Graphics.SmoothingMode = Drawing2D.SmoothingMode.HighQuality
@@ -227,7 +226,7 @@ Partial Public Class jimaku
         End If
     End Sub
 
-    Private Sub TextBox_fuchi_Tkeypress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox_fuchi.KeyPress
+    Private Sub TextBox_fuchi_keypress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox_fuchi.KeyPress
         If (e.KeyChar < "0"c Or "9"c < e.KeyChar) And e.KeyChar <> ControlChars.Back Then
             e.Handled = True
         End If
@@ -290,7 +289,7 @@ Partial Public Class jimaku
         If TextBox_BackTime.Text = "" Then TextBox_BackTime.Text = "0"
     End Sub
 
-    Private Sub Button1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_imgOpen.Click
+    Private Sub Button_imgOpen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_imgOpen.Click
         Dim ofd As OpenFileDialog = New OpenFileDialog()
         If TextBox_imgOpen.Text = "" Then
             ofd.InitialDirectory = "C:\"

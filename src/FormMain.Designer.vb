@@ -40,7 +40,7 @@ Partial Class FormMain
     Friend WithEvents CheckBox_TimerOnOff As System.Windows.Forms.CheckBox
     Friend WithEvents TextBox_TimerSet As System.Windows.Forms.TextBox
     Friend WithEvents Label_server As System.Windows.Forms.Label
-    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents Button_jimaku As System.Windows.Forms.Button
     Friend WithEvents CBTime_onoff As System.Windows.Forms.CheckBox
     Friend WithEvents GroupBox5 As System.Windows.Forms.GroupBox
     Friend WithEvents CBTime_sec As System.Windows.Forms.CheckBox
@@ -56,7 +56,7 @@ Partial Class FormMain
     Friend WithEvents TextBox_ResLesRead As System.Windows.Forms.TextBox
     Friend WithEvents Label12 As System.Windows.Forms.Label
     Friend WithEvents CheckBox_InyouReadOnOff As System.Windows.Forms.CheckBox
-    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents Button_AllStop As System.Windows.Forms.Button
     Friend WithEvents TextBox_BefRead2 As System.Windows.Forms.TextBox
     Friend WithEvents Label13 As System.Windows.Forms.Label
     <System.Diagnostics.DebuggerStepThrough()> _
@@ -88,10 +88,10 @@ Partial Class FormMain
         Me.GroupBox3 = New System.Windows.Forms.GroupBox()
         Me.CheckBox_TimerOnOff = New System.Windows.Forms.CheckBox()
         Me.TextBox_TimerSet = New System.Windows.Forms.TextBox()
-        Me.Button1 = New System.Windows.Forms.Button()
+        Me.Button_jimaku = New System.Windows.Forms.Button()
         Me.Label12 = New System.Windows.Forms.Label()
         Me.Label11 = New System.Windows.Forms.Label()
-        Me.Button2 = New System.Windows.Forms.Button()
+        Me.Button_AllStop = New System.Windows.Forms.Button()
         Me.Label13 = New System.Windows.Forms.Label()
         Me.Label_server = New System.Windows.Forms.Label()
         Me.CBTime_onoff = New System.Windows.Forms.CheckBox()
@@ -326,14 +326,14 @@ Partial Class FormMain
         Me.TextBox_TimerSet.TabIndex = 6
         Me.TextBox_TimerSet.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
-        'Button1
+        'Button_jimaku
         '
-        Me.Button1.Location = New System.Drawing.Point(328, 131)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(64, 24)
-        Me.Button1.TabIndex = 4
-        Me.Button1.Text = "字幕設定"
-        Me.ToolTipDef.SetToolTip(Me.Button1, "レス履歴を別ウインドウで表示します")
+        Me.Button_jimaku.Location = New System.Drawing.Point(328, 131)
+        Me.Button_jimaku.Name = "Button_jimaku"
+        Me.Button_jimaku.Size = New System.Drawing.Size(64, 24)
+        Me.Button_jimaku.TabIndex = 4
+        Me.Button_jimaku.Text = "字幕設定"
+        Me.ToolTipDef.SetToolTip(Me.Button_jimaku, "レス履歴を別ウインドウで表示します")
         '
         'Label12
         '
@@ -353,15 +353,15 @@ Partial Class FormMain
         Me.Label11.Text = "文字以上"
         Me.ToolTipDef.SetToolTip(Me.Label11, "全角文字は2文字分として扱う")
         '
-        'Button2
+        'Button_AllStop
         '
-        Me.Button2.Font = New System.Drawing.Font("MS UI Gothic", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.Button2.Location = New System.Drawing.Point(328, 56)
-        Me.Button2.Name = "Button2"
-        Me.Button2.Size = New System.Drawing.Size(64, 24)
-        Me.Button2.TabIndex = 42
-        Me.Button2.Text = "全停止"
-        Me.ToolTipDef.SetToolTip(Me.Button2, "レス読みを強制中断します")
+        Me.Button_AllStop.Font = New System.Drawing.Font("MS UI Gothic", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.Button_AllStop.Location = New System.Drawing.Point(328, 56)
+        Me.Button_AllStop.Name = "Button_AllStop"
+        Me.Button_AllStop.Size = New System.Drawing.Size(64, 24)
+        Me.Button_AllStop.TabIndex = 42
+        Me.Button_AllStop.Text = "全停止"
+        Me.ToolTipDef.SetToolTip(Me.Button_AllStop, "レス読みを強制中断します")
         '
         'Label13
         '
@@ -505,11 +505,11 @@ Partial Class FormMain
         Me.ClientSize = New System.Drawing.Size(404, 521)
         Me.Controls.Add(Me.Label13)
         Me.Controls.Add(Me.TextBox_BefRead2)
-        Me.Controls.Add(Me.Button2)
+        Me.Controls.Add(Me.Button_AllStop)
         Me.Controls.Add(Me.CheckBox_InyouReadOnOff)
         Me.Controls.Add(Me.GroupBox4)
         Me.Controls.Add(Me.GroupBox5)
-        Me.Controls.Add(Me.Button1)
+        Me.Controls.Add(Me.Button_jimaku)
         Me.Controls.Add(Me.Label_server)
         Me.Controls.Add(Me.GroupBox3)
         Me.Controls.Add(Me.GroupBox2)

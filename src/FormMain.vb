@@ -1445,7 +1445,7 @@ jimaku_tuika:
         EndProcess("読み飛ばし")
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+    Private Sub Button_AllStop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_AllStop.Click
         '複数レス読みの停止
 
         '読み上げフォームの制御
@@ -1667,7 +1667,7 @@ jimaku_tuika:
 
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+    Private Sub Button_jimaku_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_jimaku.Click
         oForm_jimaku.FirstWake = 1
         ShowJimaku()
     End Sub

@@ -15,7 +15,7 @@ Partial Public Class jimaku
     Friend WithEvents Button_font As System.Windows.Forms.Button
     Friend WithEvents ColorBox_mojiiro As System.Windows.Forms.TextBox
     Friend WithEvents ColorBox_fuchi As System.Windows.Forms.TextBox
-    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox_sample As System.Windows.Forms.PictureBox
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents Label3 As System.Windows.Forms.Label
@@ -60,7 +60,7 @@ Partial Public Class jimaku
         Me.TextBox_Top = New System.Windows.Forms.TextBox
         Me.ColorBox_mojiiro = New System.Windows.Forms.TextBox
         Me.ColorBox_fuchi = New System.Windows.Forms.TextBox
-        Me.PictureBox1 = New System.Windows.Forms.PictureBox
+        Me.PictureBox_sample = New System.Windows.Forms.PictureBox
         Me.Label1 = New System.Windows.Forms.Label
         Me.Label2 = New System.Windows.Forms.Label
         Me.Label3 = New System.Windows.Forms.Label
@@ -163,13 +163,13 @@ Partial Public Class jimaku
         Me.ColorBox_fuchi.TabIndex = 4
         Me.ColorBox_fuchi.Text = ""
         '
-        'PictureBox1
+        'PictureBox_sample
         '
-        Me.PictureBox1.Location = New System.Drawing.Point(8, 0)
-        Me.PictureBox1.Name = "PictureBox1"
-        Me.PictureBox1.Size = New System.Drawing.Size(72, 80)
-        Me.PictureBox1.TabIndex = 11
-        Me.PictureBox1.TabStop = False
+        Me.PictureBox_sample.Location = New System.Drawing.Point(8, 0)
+        Me.PictureBox_sample.Name = "PictureBox_sample"
+        Me.PictureBox_sample.Size = New System.Drawing.Size(72, 80)
+        Me.PictureBox_sample.TabIndex = 11
+        Me.PictureBox_sample.TabStop = False
         '
         'Label1
         '
@@ -461,7 +461,7 @@ Partial Public Class jimaku
         Me.Controls.Add(Me.Label3)
         Me.Controls.Add(Me.Label2)
         Me.Controls.Add(Me.Label1)
-        Me.Controls.Add(Me.PictureBox1)
+        Me.Controls.Add(Me.PictureBox_sample)
         Me.Controls.Add(Me.ColorBox_fuchi)
         Me.Controls.Add(Me.ColorBox_mojiiro)
         Me.Controls.Add(Me.TextBox_Top)

@@ -164,15 +164,15 @@ Partial Public Class jimaku
     End Sub
     Public Sub sample()
         Dim g As Graphics
-        g = PictureBox1.CreateGraphics()
+        g = PictureBox_sample.CreateGraphics()
 
         Dim gs As New Drawing2D.GraphicsPath
         Dim PenC As New Pen(ColorBox_fuchi.BackColor, CInt(TextBox_fuchi.Text))
         Dim BrushC As Brush = New SolidBrush(ColorBox_mojiiro.BackColor)
-        Dim mbit As Bitmap = New Bitmap(PictureBox1.Width, PictureBox1.Height)
+        Dim mbit As Bitmap = New Bitmap(PictureBox_sample.Width, PictureBox_sample.Height)
 
-        PictureBox1.Image = mbit
-        With PictureBox1
+        PictureBox_sample.Image = mbit
+        With PictureBox_sample
             g.Dispose()
             g = Graphics.FromImage(.Image)
             .Font = New Font(FontSet.Name, FontSet.Size)
@@ -188,7 +188,7 @@ Partial Public Class jimaku
         g.Dispose()
     End Sub
 
-    Private Sub PictureBox1_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PictureBox1.Paint
+    Private Sub PictureBox_sample_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PictureBox_sample.Paint
         Try
             Dim BeforeSmoothingMode As Drawing2D.SmoothingMode = e.Graphics.SmoothingMode
             e.Graphics.SmoothingMode = Drawing2D.SmoothingMode.HighQuality

@@ -106,7 +106,7 @@ Public Class LogWindowTests
                    m.Button_ESC.PerformClick()
                    Assert.True(speech.WaitForExit(5000))
                    Assert.Equal("読み飛ばし", m.Text)
-                   m.Button2.PerformClick()
+                   m.Button_AllStop.PerformClick()
                    Assert.Equal("読み飛ばし", m.Text)
                End Sub)
     End Sub

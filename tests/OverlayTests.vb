@@ -14,7 +14,7 @@ Public Class OverlayTests
     Public Sub SubtitleIsSizedToItsTextAndKeyedOffTheOutline()
         Ui.Run(Sub()
                    Dim m = Ui.Start()
-                   m.Button1.PerformClick()
+                   m.Button_jimaku.PerformClick()
                    Dim j = m.oForm_jimaku
                    Dim subtitle = Overlay(j, "f_NoVisFm")
                    j.textbox_jimaku.Text = "字幕のテスト"
@@ -81,7 +81,7 @@ Public Class OverlayTests
                    Dim m = Ui.Start()
                    Dim j = m.oForm_jimaku
                    Dim picture = Overlay(j, "f_NoVisFmimg")
-                   m.Button1.PerformClick()
+                   m.Button_jimaku.PerformClick()
                    For Each s In {New Size(800, 600), New Size(400, 1000)}
                        Using b As New Bitmap(s.Width, s.Height)
                            b.Save(s.Width & ".png", ImageFormat.Png)

@@ -15,7 +15,7 @@ Public Class StartTests
                    Assert.NotNull(m.oForm_jimaku.FontSet)
                    Assert.Equal("MS UI Gothic 18px", m.oForm_jimaku.Label_font.Text)
                    m.Button_Log.PerformClick()
-                   m.Button1.PerformClick()
+                   m.Button_jimaku.PerformClick()
                    Ui.Pump(100)
                    Assert.True(m.f.Visible)
                    Assert.True(m.oForm_jimaku.Visible)

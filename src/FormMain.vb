@@ -331,20 +331,20 @@ Public Class FormMain
     Sub GetAllText()
         Try
             If CheckServer = 1 Then
-                Dim Datespl() As String
-                Datespl = Split(TextBox_URL.Text, "=")
-                AllText = Datespl(1) + ".txt"
+                Dim UrlSpl() As String
+                UrlSpl = Split(TextBox_URL.Text, "=")
+                AllText = UrlSpl(1) + ".txt"
 
             ElseIf CheckServer = 4 Then
-                Dim Datespl() As String
-                Datespl = Split(TextBox_URL.Text, "=")
-                AllText = "sum" + Datespl(1) + ".txt"
+                Dim UrlSpl() As String
+                UrlSpl = Split(TextBox_URL.Text, "=")
+                AllText = "sum" + UrlSpl(1) + ".txt"
             Else
-                Dim Datespl() As String
-                Datespl = Split(TextBox_URL.Text, "/")
-                Dim Datespl2() As String
-                Datespl2 = Split(Datespl(Datespl.Length - 1), ".")
-                AllText = Datespl2(0) + ".txt"
+                Dim UrlSpl() As String
+                UrlSpl = Split(TextBox_URL.Text, "/")
+                Dim NameSpl() As String
+                NameSpl = Split(UrlSpl(UrlSpl.Length - 1), ".")
+                AllText = NameSpl(0) + ".txt"
 
             End If
 
@@ -804,21 +804,21 @@ Public Class FormMain
                             ' URL part before "futaba.php" plus "src/". A failed download only
                             ' changes the title; the text is still logged.
                             If InStr(AllLine, "&nbsp") Then
-                                Dim Datespl() As String
-                                Datespl = Split(AllLine, "<blockquote>")
-                                AllLine = ">" + Datespl(1)
+                                Dim LineSpl() As String
+                                LineSpl = Split(AllLine, "<blockquote>")
+                                AllLine = ">" + LineSpl(1)
                                 '画像の処理
                                 If oForm_jimaku.CheckBox_AddImg.Checked = True Then
                                     Try
-                                        Dim DateSpl_img() As String
-                                        Dim dateSpl_img2() As String
+                                        Dim ImgSpl() As String
+                                        Dim UrlSpl() As String
                                         Dim imgName As String
-                                        DateSpl_img = Split(Datespl(0), ">")
-                                        imgName = DateSpl_img(2).Replace("</a", "")
-                                        dateSpl_img2 = Split(TextBox_URL.Text, "futaba.php")
+                                        ImgSpl = Split(LineSpl(0), ">")
+                                        imgName = ImgSpl(2).Replace("</a", "")
+                                        UrlSpl = Split(TextBox_URL.Text, "futaba.php")
 
                                         Dim wc As New System.Net.WebClient
-                                        wc.DownloadFile(dateSpl_img2(0) + "src/" + imgName, SrcFilePath(imgName))
+                                        wc.DownloadFile(UrlSpl(0) + "src/" + imgName, SrcFilePath(imgName))
                                         wc.Dispose()
                                         HonbunStr += imgName + "<img>" + ControlChars.CrLf
                                     Catch ex As Exception
@@ -885,21 +885,21 @@ Public Class FormMain
                             ResRes = True
 
                             If InStr(AllLine, "&nbsp") Then
-                                Dim Datespl() As String
-                                Datespl = Split(AllLine, "blockquote")
-                                AllLine = ">" + Datespl(1)
+                                Dim LineSpl() As String
+                                LineSpl = Split(AllLine, "blockquote")
+                                AllLine = ">" + LineSpl(1)
                                 '画像の処理
                                 If oForm_jimaku.CheckBox_AddImg.Checked = True Then
                                     Try
-                                        Dim DateSpl_img() As String
-                                        Dim dateSpl_img2() As String
+                                        Dim ImgSpl() As String
+                                        Dim UrlSpl() As String
                                         Dim imgName As String
-                                        DateSpl_img = Split(Datespl(0), ">")
-                                        imgName = DateSpl_img(2).Replace("</a", "")
-                                        dateSpl_img2 = Split(TextBox_URL.Text, "juntv.php")
+                                        ImgSpl = Split(LineSpl(0), ">")
+                                        imgName = ImgSpl(2).Replace("</a", "")
+                                        UrlSpl = Split(TextBox_URL.Text, "juntv.php")
 
                                         Dim wc As New System.Net.WebClient
-                                        wc.DownloadFile(dateSpl_img2(0) + "src/" + imgName, SrcFilePath(imgName))
+                                        wc.DownloadFile(UrlSpl(0) + "src/" + imgName, SrcFilePath(imgName))
                                         wc.Dispose()
                                         HonbunStr += imgName + "<img>" + ControlChars.CrLf
                                     Catch ex As Exception
@@ -959,24 +959,24 @@ Public Class FormMain
                             ResRes = True
 
                             If InStr(AllLine, "src") Then
-                                Dim Datespl() As String
-                                Datespl = Split(AllLine, "<blockquote>")
-                                AllLine = "<blockquote>" + Datespl(1)
+                                Dim LineSpl() As String
+                                LineSpl = Split(AllLine, "<blockquote>")
+                                AllLine = "<blockquote>" + LineSpl(1)
                                 '画像の処理
                                 If oForm_jimaku.CheckBox_AddImg.Checked = True Then
                                     Try
-                                        Dim DateSpl_img() As String
-                                        Dim dateSpl_img2() As String
+                                        Dim ImgSpl() As String
+                                        Dim UrlSpl() As String
                                         Dim imgName As String
-                                        DateSpl_img = Split(Datespl(0), "src/")
+                                        ImgSpl = Split(LineSpl(0), "src/")
 
-                                        DateSpl_img = Split(DateSpl_img(1), """")
-                                        imgName = DateSpl_img(0)
+                                        ImgSpl = Split(ImgSpl(1), """")
+                                        imgName = ImgSpl(0)
 
-                                        dateSpl_img2 = Split(TextBox_URL.Text, "siokara.php")
+                                        UrlSpl = Split(TextBox_URL.Text, "siokara.php")
 
                                         Dim wc As New System.Net.WebClient
-                                        wc.DownloadFile(dateSpl_img2(0) + "src/" + imgName, SrcFilePath(imgName))
+                                        wc.DownloadFile(UrlSpl(0) + "src/" + imgName, SrcFilePath(imgName))
                                         wc.Dispose()
                                         HonbunStr += imgName + "<img>" + ControlChars.CrLf
                                     Catch ex As Exception
@@ -1036,7 +1036,7 @@ Public Class FormMain
 
                 If InStr(AllLine, "<table><tr><th>") Then
                     Dim strArray() As String
-                    Dim depth As Integer
+                    Dim pos As Integer
                     Dim Dainari_Flag As Boolean = False
                     strArray = Split(AllLine, ">")
                     If ResCount > NewRes Then
@@ -1067,18 +1067,18 @@ Public Class FormMain
                             End If
                             If Not Dainari_Flag Then
                                 '大雑把本文検出
-                                depth = strArray(i).IndexOf("<blockquote")
-                                If depth <> -1 Then
+                                pos = strArray(i).IndexOf("<blockquote")
+                                If pos <> -1 Then
                                     Dainari_Flag = True
                                 End If
-                                depth = strArray(i).IndexOf("画像")
-                                If depth <> -1 Then
+                                pos = strArray(i).IndexOf("画像")
+                                If pos <> -1 Then
                                     '画像名を表示
                                     '画像の処理
                                     If oForm_jimaku.CheckBox_AddImg.Checked = True Then
                                         Try
                                             Dim imgName As String
-                                            Dim dateSpl_img2() As String
+                                            Dim UrlSpl() As String
                                             imgName = strArray(i + 1).Replace("</a", "")
 
                                             'v.15.06.25追加            
@@ -1090,10 +1090,10 @@ Public Class FormMain
 
                                             ' The image base is the URL up to its first "res",
                                             ' plus "src/".
-                                            dateSpl_img2 = Split(TextBox_URL.Text, "res")
+                                            UrlSpl = Split(TextBox_URL.Text, "res")
 
                                             Dim wc As New System.Net.WebClient
-                                            wc.DownloadFile(dateSpl_img2(0) + "src/" + imgName, SrcFilePath(imgName))
+                                            wc.DownloadFile(UrlSpl(0) + "src/" + imgName, SrcFilePath(imgName))
                                             wc.Dispose()
                                             HonbunStr += imgName + "<img>" + ControlChars.CrLf
                                         Catch ex As Exception
@@ -1103,8 +1103,8 @@ Public Class FormMain
                                 End If
                             Else
                                 '終了文検出
-                                depth = strArray(i).IndexOf("</blockquote")
-                                If depth <> -1 Then
+                                pos = strArray(i).IndexOf("</blockquote")
+                                If pos <> -1 Then
                                     Dainari_Flag = False
                                     Exit For
                                 End If
@@ -1150,23 +1150,23 @@ Public Class FormMain
                         '実況ス対応
                         If CheckServer = 12 Then
                             If InStr(AllLine, "small") Then
-                                Dim Datespl() As String
-                                Datespl = Split(AllLine, "</a>")
-                                AllLine = "<blockquote>" + ">" + Datespl(3)
+                                Dim LineSpl() As String
+                                LineSpl = Split(AllLine, "</a>")
+                                AllLine = "<blockquote>" + ">" + LineSpl(3)
 
                                 '画像の処理
                                 If oForm_jimaku.CheckBox_AddImg.Checked = True Then
                                     Try
-                                        Dim DateSpl_img() As String
-                                        Dim dateSpl_img2() As String
+                                        Dim ImgSpl() As String
+                                        Dim UrlSpl() As String
                                         Dim imgName As String
-                                        DateSpl_img = Split(Datespl(1), ">")
-                                        imgName = DateSpl_img(2)
+                                        ImgSpl = Split(LineSpl(1), ">")
+                                        imgName = ImgSpl(2)
 
-                                        dateSpl_img2 = Split(TextBox_URL.Text, "res")
+                                        UrlSpl = Split(TextBox_URL.Text, "res")
 
                                         Dim wc As New System.Net.WebClient
-                                        wc.DownloadFile(dateSpl_img2(0) + "src/" + imgName, SrcFilePath(imgName))
+                                        wc.DownloadFile(UrlSpl(0) + "src/" + imgName, SrcFilePath(imgName))
                                         wc.Dispose()
                                         HonbunStr += imgName + "<img>" + ControlChars.CrLf
                                     Catch ex As Exception
@@ -1182,26 +1182,26 @@ Public Class FormMain
                         End If
 
                         If InStr(AllLine, "&nbsp") Then
-                            Dim Datespl() As String
+                            Dim LineSpl() As String
                             '複数行にわたってのつながり。2008.05.02
 
-                            Datespl = Split(AllLine, "</a>")
+                            LineSpl = Split(AllLine, "</a>")
                             ' The body is the third "</a>" piece. Prefixing "<blockquote>>" makes
                             ' the first ">" piece switch output on in the loop below.
-                            AllLine = "<blockquote>" + ">" + Datespl(2)
+                            AllLine = "<blockquote>" + ">" + LineSpl(2)
 
                             '画像の処理
                             If oForm_jimaku.CheckBox_AddImg.Checked = True Then
                                 Try
-                                    Dim DateSpl_img() As String
-                                    Dim dateSpl_img2() As String
+                                    Dim ImgSpl() As String
+                                    Dim UrlSpl() As String
                                     Dim imgName As String
-                                    DateSpl_img = Split(Datespl(0), ">")
-                                    imgName = DateSpl_img(2).Replace("</a", "")
-                                    dateSpl_img2 = Split(TextBox_URL.Text, "res")
+                                    ImgSpl = Split(LineSpl(0), ">")
+                                    imgName = ImgSpl(2).Replace("</a", "")
+                                    UrlSpl = Split(TextBox_URL.Text, "res")
 
                                     Dim wc As New System.Net.WebClient
-                                    wc.DownloadFile(dateSpl_img2(0) + "src/" + imgName, SrcFilePath(imgName))
+                                    wc.DownloadFile(UrlSpl(0) + "src/" + imgName, SrcFilePath(imgName))
                                     wc.Dispose()
                                     HonbunStr = HonbunStr + imgName + "<img>" + ControlChars.CrLf
                                 Catch ex As Exception
@@ -1385,8 +1385,8 @@ jimaku_tuika:
         End Try
 
         Try
-            Dim netFrameProcName As String = "SofTalkw"
-            Dim processes As Process() = Process.GetProcessesByName(netFrameProcName)
+            Dim speechProcName As String = "SofTalkw"
+            Dim processes As Process() = Process.GetProcessesByName(speechProcName)
             If processes.Length = 0 Then
                 Exit Sub
             End If
@@ -1399,14 +1399,14 @@ jimaku_tuika:
     End Sub
 
     ''' <summary>
-    ''' Kills the first running process named by netFrameProcName and shows com in the title. With
+    ''' Kills the first running process named by speechProcName and shows com in the title. With
     ''' none running, it returns and the title stays as it was.
     ''' </summary>
     Sub EndProcess(ByVal com As String)
         Try
 
-            Dim netFrameProcName As String = "SofTalkw"
-            Dim processes As Process() = Process.GetProcessesByName(netFrameProcName)
+            Dim speechProcName As String = "SofTalkw"
+            Dim processes As Process() = Process.GetProcessesByName(speechProcName)
             If processes.Length = 0 Then
                 Exit Sub
             End If

@@ -76,10 +76,9 @@ Dim MForm As FormMain
                 Dim ResB() As String
                 Dim ResA() As String
                 Dim SplitSTR() As String
-                Dim ImgFileName As String
+                Dim PortChar As String
 
-                Dim ImgSTR As String = ""
-                Dim RepeatSTR As String = ""
+                Dim MirrorSTR As String = ""
 
                 ListView_log.Clear()
                 ListView_log.View = View.Details
@@ -126,11 +125,11 @@ Dim MForm As FormMain
 
                             For http = 0 To ResA(1).Length - 1
 
-                                ImgFileName = ResA(1).Substring(http, 1)
+                                PortChar = ResA(1).Substring(http, 1)
 
-                                If IsNumeric(ImgFileName) = False Then
+                                If IsNumeric(PortChar) = False Then
 
-                                    ImgSTR = ImgSTR & "http:" & ResA(0) & ":" & ResA(1).Substring(0, http) & "/" & vbCrLf
+                                    MirrorSTR = MirrorSTR & "http:" & ResA(0) & ":" & ResA(1).Substring(0, http) & "/" & vbCrLf
                                     'ログ表示
                                     ResKazu = ResKazu + 1
                                     Exit For
@@ -139,7 +138,7 @@ Dim MForm As FormMain
 
                                     ' When every remaining character is a digit, the whole
                                     ' rest is kept as the port.
-                                    ImgSTR = ImgSTR & "http:" & ResA(0) & ":" & ResA(1).Substring(0, http + 1) & "/" & vbCrLf
+                                    MirrorSTR = MirrorSTR & "http:" & ResA(0) & ":" & ResA(1).Substring(0, http + 1) & "/" & vbCrLf
                                     'ログ表示
                                     ResKazu = ResKazu + 1
                                 End If
@@ -162,18 +161,18 @@ Dim MForm As FormMain
 
                             For http = 0 To ResA(1).Length - 1
 
-                                ImgFileName = ResA(1).Substring(http, 1)
+                                PortChar = ResA(1).Substring(http, 1)
 
-                                If IsNumeric(ImgFileName) = False Then
+                                If IsNumeric(PortChar) = False Then
 
-                                    ImgSTR = ImgSTR & "mms:" & ResA(0) & ":" & ResA(1).Substring(0, http) & "/" & vbCrLf
+                                    MirrorSTR = MirrorSTR & "mms:" & ResA(0) & ":" & ResA(1).Substring(0, http) & "/" & vbCrLf
                                     'ログ表示
                                     ResKazu = ResKazu + 1
                                     Exit For
 
                                 ElseIf http = ResA(1).Length - 1 Then
 
-                                    ImgSTR = ImgSTR & "mms:" & ResA(0) & ":" & ResA(1).Substring(0, http + 1) & "/" & vbCrLf
+                                    MirrorSTR = MirrorSTR & "mms:" & ResA(0) & ":" & ResA(1).Substring(0, http + 1) & "/" & vbCrLf
                                     'ログ表示
                                     ResKazu = ResKazu + 1
                                 End If
@@ -191,7 +190,7 @@ Dim MForm As FormMain
                     End Try
                 Next
 
-                mirrorshow(ImgSTR)
+                mirrorshow(MirrorSTR)
 
                 sreader.Close()
 

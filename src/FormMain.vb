@@ -1358,16 +1358,11 @@ jimaku_tuika:
     Sub wariCommandPrompt(ByVal onoff As Boolean)
         Try
 
-            'コマンドプロンプトのウィンドウを開く場合 = False
-            Dim useShellExecute As Boolean = False
-            'コマンドプロンプトのウィンドウを表示するかどうか = True
-            Dim createNoWindow As Boolean = True
-
             'ComSpec(cmd.exe)のパスを取得
             Dim psi As New System.Diagnostics.ProcessStartInfo()
             psi.FileName = System.Environment.GetEnvironmentVariable("ComSpec")
-            psi.UseShellExecute = useShellExecute 'シェルを使用しない
-            psi.CreateNoWindow = createNoWindow 'コンソールを開かない
+            psi.UseShellExecute = False 'シェルを使用しない
+            psi.CreateNoWindow = True 'コンソールを開かない
 
             psi.FileName = Application.StartupPath + "\" + exeName
             If onoff = True Then
@@ -1559,20 +1554,20 @@ jimaku_tuika:
     End Sub
 
     Private Sub TextBox_TimerSet_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox_TimerSet.KeyPress
-        ' Only digits and backspace (Chr(8)) are accepted from the keyboard.
-        If (e.KeyChar < "0"c Or e.KeyChar > "9"c) And e.KeyChar <> Chr(8) Then
+        ' Only digits and backspace are accepted from the keyboard.
+        If (e.KeyChar < "0"c Or e.KeyChar > "9"c) And e.KeyChar <> ControlChars.Back Then
             e.Handled = True
         End If
     End Sub
 
     Private Sub Textbox_ResWaitA_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Textbox_ResWaitA.KeyPress
-        If (e.KeyChar < "0"c Or e.KeyChar > "9"c) And e.KeyChar <> Chr(8) Then
+        If (e.KeyChar < "0"c Or e.KeyChar > "9"c) And e.KeyChar <> ControlChars.Back Then
             e.Handled = True
         End If
     End Sub
 
     Private Sub TextBox_ResWaitB_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox_ResWaitB.KeyPress
-        If (e.KeyChar < "0"c Or e.KeyChar > "9"c) And e.KeyChar <> Chr(8) Then
+        If (e.KeyChar < "0"c Or e.KeyChar > "9"c) And e.KeyChar <> ControlChars.Back Then
             e.Handled = True
         End If
     End Sub
@@ -1635,30 +1630,24 @@ jimaku_tuika:
             ReadTimeText = ""
             Try
                 Dim dt As DateTime = DateTime.Now
-                Dim H As Integer = dt.Hour
-                Dim M As Integer = dt.Minute
-                Dim y As Integer = dt.Year
-                Dim M_ As Integer = dt.Month
-                Dim d As Integer = dt.Day
-                Dim s As Integer = dt.Second
 
                 If CBTime_yyyy.Checked = True Then
-                    ReadTimeText = ReadTimeText + CStr(y) + "ねん"
+                    ReadTimeText = ReadTimeText + CStr(dt.Year) + "ねん"
                 End If
                 If CBTime_mon.Checked = True Then
-                    ReadTimeText = ReadTimeText + CStr(M_) + "がつ"
+                    ReadTimeText = ReadTimeText + CStr(dt.Month) + "がつ"
                 End If
                 If CBTime_day.Checked = True Then
-                    ReadTimeText = ReadTimeText + CStr(d) + "にち"
+                    ReadTimeText = ReadTimeText + CStr(dt.Day) + "にち"
                 End If
                 If CBTime_hour.Checked = True Then
-                    ReadTimeText = ReadTimeText + CStr(H) + "じ"
+                    ReadTimeText = ReadTimeText + CStr(dt.Hour) + "じ"
                 End If
                 If CBTime_min.Checked = True Then
-                    ReadTimeText = ReadTimeText + CStr(M) + "ふん"
+                    ReadTimeText = ReadTimeText + CStr(dt.Minute) + "ふん"
                 End If
                 If CBTime_sec.Checked = True Then
-                    ReadTimeText = ReadTimeText + CStr(s) + "びょう"
+                    ReadTimeText = ReadTimeText + CStr(dt.Second) + "びょう"
                 End If
             Catch ex As Exception
                 MsgBox("時間読み：" + ex.Message)

@@ -225,8 +225,7 @@ Dim MForm As FormMain
 
         If ListView_log.SelectedItems.Count = 0 Then Exit Sub
 
-        Dim lvsi As New ListViewItem
-        lvsi = ListView_log.SelectedItems.Item(0)
+        Dim lvsi As ListViewItem = ListView_log.SelectedItems.Item(0)
 
         Dim BunyouSuu As Integer = 0
         Dim z() As String

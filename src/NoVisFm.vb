@@ -28,12 +28,9 @@ Public Class NoVisFm
     ''' </summary>
     Private Sub NoVisFm_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
         Try
-            Dim mode As Drawing2D.SmoothingMode = e.Graphics.SmoothingMode
             e.Graphics.SmoothingMode = Drawing2D.SmoothingMode.HighQuality
-            Dim cmode As Drawing2D.CompositingQuality = e.Graphics.CompositingQuality
             e.Graphics.CompositingQuality = Drawing2D.CompositingQuality.HighQuality
 
-            Dim str As String = JForm.sample_text
             Dim gpath As New GraphicsPath
             Dim family As New FontFamily(JForm.FontSet.Name)
             gpath.AddString(JForm.textbox_jimaku.Text, family, CType(JForm.FontSet.Style, Integer), JForm.FontSet.Size, New Point(0, 0), StringFormat.GenericDefault)

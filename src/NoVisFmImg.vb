@@ -49,17 +49,14 @@ Public Class NoVisFmImg
             ' The file named in TextBox_imgOpen is read again on every paint.
             Dim img As New System.Drawing.Bitmap(JForm.TextBox_imgOpen.Text)
 
-            Dim mode As Drawing2D.SmoothingMode = e.Graphics.SmoothingMode
             e.Graphics.SmoothingMode = Drawing2D.SmoothingMode.HighQuality
-            Dim cmode As Drawing2D.CompositingQuality = e.Graphics.CompositingQuality
             e.Graphics.CompositingQuality = Drawing2D.CompositingQuality.HighQuality
-            Dim g As System.Drawing.Graphics = e.Graphics
-            g.InterpolationMode = System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
+            e.Graphics.InterpolationMode = System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
 
 
             ' Stretches the picture to imgRsizeW by imgRsizeH from the top-left, whatever its own
             ' size.
-            g.DrawImage(img, 0, 0, JForm.imgRsizeW, JForm.imgRsizeH)
+            e.Graphics.DrawImage(img, 0, 0, JForm.imgRsizeW, JForm.imgRsizeH)
             img.Dispose()
         Catch ex As Exception
         End Try

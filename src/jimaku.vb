@@ -194,7 +194,6 @@ Partial Public Class jimaku
             e.Graphics.SmoothingMode = Drawing2D.SmoothingMode.HighQuality
             Dim BeforeCompositingQuality As Drawing2D.CompositingQuality = e.Graphics.CompositingQuality
             e.Graphics.CompositingQuality = Drawing2D.CompositingQuality.HighQuality
-            Dim cc As String = "MForm.sampletxt"
             Dim gs As New Drawing2D.GraphicsPath
             gs.AddString("A", New FontFamily(FontSet.Name), _
             CInt(FontSet.Style), FontSet.Size, New Point(0, 0), StringFormat.GenericDefault)

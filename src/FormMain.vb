@@ -1470,7 +1470,7 @@ jimaku_tuika:
             f.Visible = True
             f.BefRead = TextBox_BefRead.Text
             f.AftRead = TextBox_AftRead.Text
-            f.DinariRead = TextBox_DainariRead.Text
+            f.DainariRead = TextBox_DainariRead.Text
             f.AllText = AllText
             f.DirLog = DirLog
             ReadFormLog()

@@ -2,7 +2,7 @@ Imports System.IO
 
 Partial Public Class LogForm
 
-Public DinariRead As String
+Public DainariRead As String
 Public BefRead As String
 Public AftRead As String
 Public DirLog As String
@@ -86,8 +86,8 @@ Dim MForm As FormMain
                 ListView_log.Columns.Add("レス", 330, HorizontalAlignment.Left)
 
                 '引用文字の削除
-                If DinariRead <> "" Then
-                    ReadLog = ReadLog.Replace(DinariRead, ">")
+                If DainariRead <> "" Then
+                    ReadLog = ReadLog.Replace(DainariRead, ">")
                 End If
 
                 If BefRead <> "" Then
@@ -316,7 +316,7 @@ Dim MForm As FormMain
 
         If MForm.CheckBox_InyouReadOnOff.Checked = True Then
             ' Runs on the whole string, so ">" in the prefixes is replaced as well.
-            BefAftReadSTR = BefAftReadSTR.Replace(">", DinariRead)
+            BefAftReadSTR = BefAftReadSTR.Replace(">", DainariRead)
         End If
 
         'レス後読み上げ

@@ -11,7 +11,6 @@ Partial Public Class jimaku
     ''' </summary>
     Dim f_NoVisFm As New NoVisFm(Me)
     Dim f_NoVisFmimg As New NoVisFmImg(Me)
-    Public sample_text As String
 
     Private Sub jimaku_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         ' Closing only hides the window, so this instance and its two overlay forms survive for
